@@ -117,11 +117,11 @@ Public Class form_PartNumber
         tb_Name.AutoCompleteCustomSource = m_RecentList_Name
         tb_Descr.AutoCompleteCustomSource = m_RecentList_Desc
 
-        If (Current_Rights(MODULES.MODULE_PART_NO) And RIGHTS.READ) = 0 Then
+        If (Current_Rights(COL_RIGHTS.料号管理) And RIGHTS.READ) = 0 Then
             bt_Query.Enabled = False
         End If
 
-        If (Current_Rights(MODULES.MODULE_PART_NO) And RIGHTS.WRITE) = 0 Then
+        If (Current_Rights(COL_RIGHTS.料号管理) And RIGHTS.WRITE) = 0 Then
             bt_Save.Enabled = False
         End If
 

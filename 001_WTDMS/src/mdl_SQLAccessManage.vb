@@ -63,6 +63,11 @@ Public Module mdl_SQLAccessManage
         Return m_SQL.Query(strQuery, r_Table)
     End Function
 
+    ' The older form, without a module's right, that form_Query calls.
+    Public Function SQL_Query(strQuery As String, ByRef r_Table As DataTable) As Boolean
+        Return m_SQL.Query(strQuery, r_Table)
+    End Function
+
     ''' <summary>
     ''' Joins cells with "," and rows with ";". Two rows (a,b) and (c,d) give "a,b;c,d".
     ''' </summary>
@@ -124,9 +129,9 @@ Public Module mdl_SQLAccessManage
         Return False
     End Function
 
-    Public Function SQL_DataReader(RightID As RIGHTS, strSelect As String, ByRef valueTable() As Object) As Boolean
+    Public Function SQL_DataReader(RightID As RIGHTS, strSelect As String, ByRef valueTable() As Object, Optional ParamName() As String = Nothing, Optional ParamValue() As Object = Nothing) As Boolean
         If (Current_Rights(RightID) And RIGHTS.READ) = 0 Then Return False
-        Return m_SQL.DataReader(strSelect, valueTable)
+        Return m_SQL.DataReader(strSelect, valueTable, ParamName, ParamValue)
     End Function
 
     Public Transactionmsg As String

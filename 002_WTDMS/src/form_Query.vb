@@ -127,7 +127,7 @@ Public Class form_Query
         combo = Grid_Conditions.ComboBox(COLS.运算)
         combo.Locked = True
         combo.AutoComplete = True
-        For i = 0 To (rel_Operator.Length / 2) - 1
+        For i = 0 To (rel_Operator.Length / 4) - 1
             combo.Items.Add(rel_Operator(i, 0))
         Next
         combo = Nothing
@@ -471,14 +471,13 @@ Public Class form_Query
                 strText = Grid_Conditions.Cell(i, COLS.字段).Text
                 strCOND += strText
 
-                strText = Grid_Conditions.Cell(i, COLS.运算).Text
-                strCOND += " " + GetRelOperatorSQL(strText) + " "
+                strOpName = Grid_Conditions.Cell(i, COLS.运算).Text
 
                 strText = Grid_Conditions.Cell(i, COLS.字段_值).Text
                 If CheckTextIsValidSectionName(strText) = SECTION_TYPE.字段 Then
-                    strCOND += " " + strText + " "
+                    strCOND += " " + GetRelOperatorSQL(strOpName, 1).TrimEnd("'"c, "%"c) + " " + strText + " "
                 Else
-                    strCOND += "'" + MySql.Data.MySqlClient.MySqlHelper.EscapeString(strText) + "' "
+                    strCOND += " " + GetRelOperatorSQL(strOpName, 1) + MySql.Data.MySqlClient.MySqlHelper.EscapeString(strText) + GetRelOperatorSQL(strOpName, 2) + " "
                 End If
             End If
         Next
@@ -499,10 +498,10 @@ Public Class form_Query
         Next
         Return ""
     End Function
-    Private Function GetRelOperatorSQL(ByVal disname As String) As String
-        For i = 0 To (rel_Operator.Length / 2) - 1
+    Private Function GetRelOperatorSQL(ByVal disname As String, ByVal col As Integer) As String
+        For i = 0 To (rel_Operator.Length / 4) - 1
             If rel_Operator(i, 0) = disname Then
-                Return rel_Operator(i, 1)
+                Return rel_Operator(i, col)
             End If
         Next
         Return ""

@@ -105,7 +105,7 @@ Public Class form_QuerySim
         Left = My.Settings.FORM_QUERYSIM_X
         Top = My.Settings.FORM_QUERYSIM_Y
 
-        If (Current_Rights(RIGHTS_INDEX.COMPONENT_INDEX) And RIGHTS.READ) = 0 Then
+        If (Current_Rights(COL_RIGHTS.料号管理) And RIGHTS.READ) = 0 Then
             bt_Query.Enabled = False
             bt_QueryQuick.Enabled = False
         End If
