@@ -122,7 +122,7 @@ Namespace FlexCell
                 Return m_Grid.View.Columns(m_Col).Width
             End Get
             Set(value As Integer)
-                m_Grid.View.Columns(m_Col).Width = value
+                m_Grid.Layout(Sub() m_Grid.View.Columns(m_Col).Width = value)
             End Set
         End Property
     End Class
@@ -227,6 +227,9 @@ Namespace FlexCell
         Private m_ExtendLastCol As Boolean
         Private m_EditCombo As ComboBox
         Private m_EditRow As Integer
+        Private m_LeftCell As LeaveCellEventArgs
+        ' Above 0 while the grid or the code sets widths: ColWidthChange tells of the user's resizing.
+        Private m_Layout As Integer
 
         Public AllowUserSort As Boolean
         Public DisplayFocusRect As Boolean = True
@@ -250,12 +253,12 @@ Namespace FlexCell
             AddHandler View.CellValuePushed, AddressOf View_CellValuePushed
             AddHandler View.CellFormatting, AddressOf View_CellFormatting
             AddHandler View.CellBeginEdit, AddressOf View_CellBeginEdit
-            AddHandler View.CellValidated, Sub(s, e) RaiseEvent LeaveCell(Me, New LeaveCellEventArgs With {.Row = e.RowIndex + 1, .Col = e.ColumnIndex})
             AddHandler View.CurrentCellChanged, AddressOf View_CurrentCellChanged
             AddHandler View.SelectionChanged, Sub(s, e) RaiseEvent SelChange(Me, New SelChangeEventArgs With {.FirstRow = Selection.FirstRow})
-            AddHandler View.ColumnWidthChanged, Sub(s, e) RaiseEvent ColWidthChange(Me, New ColWidthChangeEventArgs)
+            AddHandler View.ColumnWidthChanged, Sub(s, e)
+                                                    If m_Layout = 0 AndAlso e.Column.AutoSizeMode <> DataGridViewAutoSizeColumnMode.Fill Then RaiseEvent ColWidthChange(Me, New ColWidthChangeEventArgs)
+                                                End Sub
             AddHandler View.ColumnHeaderMouseClick, AddressOf View_ColumnHeaderMouseClick
-            AddHandler View.UserDeletingRow, AddressOf View_UserDeletingRow
             AddHandler View.DataError, Sub(s, e) e.ThrowException = False
             AddHandler View.KeyDown, AddressOf View_KeyDown
             AddHandler View.MouseDown, Sub(s, e) TrackMouse(e)
@@ -292,31 +295,43 @@ Namespace FlexCell
                 Return m_Columns.Count
             End Get
             Set(value As Integer)
-                value = Math.Max(value, 1)
-                CommitEditor()
-                While m_Columns.Count > value
-                    m_Columns.RemoveAt(m_Columns.Count - 1)
-                    View.Columns.RemoveAt(View.Columns.Count - 1)
-                End While
-                While m_Columns.Count < value
-                    m_Columns.Add(New Column(Me, m_Columns.Count))
-                    Dim col As New DataGridViewTextBoxColumn With {.SortMode = DataGridViewColumnSortMode.Programmatic}
-                    View.Columns.Add(col)
-                End While
-                For Each row In m_Cells
-                    If row IsNot Nothing Then
-                        For Each key In row.Keys.Where(Function(k) k >= value).ToList()
-                            row.Remove(key)
-                        Next
-                    End If
-                Next
-                For c As Integer = 0 To value - 1
-                    View.Columns(c).Frozen = c < m_FixedCols
-                    View.Columns(c).AutoSizeMode = If(m_ExtendLastCol AndAlso c = value - 1, DataGridViewAutoSizeColumnMode.Fill, DataGridViewAutoSizeColumnMode.NotSet)
-                Next
-                RefreshHeaders()
+                Layout(Sub() SetCols(Math.Max(value, 1)))
             End Set
         End Property
+
+        Friend Sub Layout(action As Action)
+            m_Layout += 1
+            Try
+                action()
+            Finally
+                m_Layout -= 1
+            End Try
+        End Sub
+
+        Private Sub SetCols(value As Integer)
+            CommitEditor()
+            While m_Columns.Count > value
+                m_Columns.RemoveAt(m_Columns.Count - 1)
+                View.Columns.RemoveAt(View.Columns.Count - 1)
+            End While
+            While m_Columns.Count < value
+                m_Columns.Add(New Column(Me, m_Columns.Count))
+                Dim col As New DataGridViewTextBoxColumn With {.SortMode = DataGridViewColumnSortMode.Programmatic}
+                View.Columns.Add(col)
+            End While
+            For Each row In m_Cells
+                If row IsNot Nothing Then
+                    For Each key In row.Keys.Where(Function(k) k >= value).ToList()
+                        row.Remove(key)
+                    Next
+                End If
+            Next
+            For c As Integer = 0 To value - 1
+                View.Columns(c).Frozen = c < m_FixedCols
+                View.Columns(c).AutoSizeMode = If(m_ExtendLastCol AndAlso c = value - 1, DataGridViewAutoSizeColumnMode.Fill, DataGridViewAutoSizeColumnMode.NotSet)
+            Next
+            RefreshHeaders()
+        End Sub
 
         Public Property FixedRows As Integer
             Get
@@ -369,7 +384,6 @@ Namespace FlexCell
             Set(value As Boolean)
                 m_Locked = value
                 CommitEditor()
-                View.AllowUserToDeleteRows = m_Bound IsNot Nothing AndAlso Not value
             End Set
         End Property
 
@@ -504,16 +518,20 @@ Namespace FlexCell
         End Function
 
         Friend Function GetText(row As Integer, col As Integer) As String
-            If IsBound(row, col) AndAlso row < Rows Then Return Convert.ToString(m_Bound(row - m_FixedRows)(col - 1))
+            If IsBound(row, col) AndAlso row < Rows Then Return Convert.ToString(m_Bound(row - m_FixedRows).Row(col - 1))
             Dim data As CellData = FindData(row, col)
             Return If(data Is Nothing, "", data.Text)
         End Function
 
         Friend Sub SetText(row As Integer, col As Integer, value As String)
             If value Is Nothing Then value = ""
+            If m_EditCombo IsNot Nothing AndAlso m_EditRow = row AndAlso m_EditCombo.Col = col Then
+                m_EditCombo.Visible = False
+                m_EditCombo = Nothing
+            End If
             If GetText(row, col) = value Then Return
             If IsBound(row, col) Then
-                m_Bound(row - m_FixedRows)(col - 1) = value
+                m_Bound(row - m_FixedRows).Row(col - 1) = value
             Else
                 GetData(row, col).Text = value
             End If
@@ -553,6 +571,10 @@ Namespace FlexCell
 
 #Region "Data binding"
         Public Sub SetDataBinding(table As DataTable, Optional dataMember As String = "", Optional showHeader As Boolean = True, Optional headerRows As Integer = 1)
+            Layout(Sub() Bind(table, showHeader, headerRows))
+        End Sub
+
+        Private Sub Bind(table As DataTable, showHeader As Boolean, headerRows As Integer)
             CommitEditor()
             m_Bound = New DataView(table)
             Merges.Clear()
@@ -565,7 +587,6 @@ Namespace FlexCell
                 If showHeader Then GetData(0, c).Text = table.Columns(c - 1).ColumnName
             Next
             RefreshHeaders()
-            Locked = m_Locked
             View.Invalidate()
         End Sub
 
@@ -586,16 +607,13 @@ Namespace FlexCell
             View.Invalidate()
         End Sub
 
-        Private Sub View_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs)
-            Dim row As Integer = e.Row.Index + 1
+        ''' <summary>The Delete key deletes the current row of a bound grid, unless BeforeUserDeleteRow cancels.</summary>
+        Private Sub DeleteCurrentRow()
+            Dim cur As DataGridViewCell = View.CurrentCell
+            If m_Bound Is Nothing OrElse m_Locked OrElse cur Is Nothing OrElse cur.RowIndex + 1 < m_FixedRows Then Return
             Dim args As New BeforeUserDeleteRowEventArgs
-            If row >= m_FixedRows Then RaiseEvent BeforeUserDeleteRow(Me, args)
-            If row < m_FixedRows OrElse args.Cancel Then
-                e.Cancel = True
-                Return
-            End If
-            m_Bound(row - m_FixedRows).Delete()
-            m_Cells.RemoveAt(row)
+            RaiseEvent BeforeUserDeleteRow(Me, args)
+            If Not args.Cancel Then RemoveItem(cur.RowIndex + 1)
         End Sub
 #End Region
 
@@ -653,13 +671,20 @@ Namespace FlexCell
             If m_EditRow < Rows Then SetText(m_EditRow, combo.Col, combo.Text)
         End Sub
 
+        ''' <summary>LeaveCell for the cell left, then RowColChange for the new one.</summary>
         Private Sub View_CurrentCellChanged(sender As Object, e As EventArgs)
+            If m_LeftCell IsNot Nothing Then RaiseEvent LeaveCell(Me, m_LeftCell)
             Dim cur As DataGridViewCell = View.CurrentCell
+            m_LeftCell = If(cur Is Nothing, Nothing, New LeaveCellEventArgs With {.Row = cur.RowIndex + 1, .Col = cur.ColumnIndex})
             If cur IsNot Nothing Then RaiseEvent RowColChange(Me, New RowColChangeEventArgs With {.Row = cur.RowIndex + 1, .Col = cur.ColumnIndex})
         End Sub
 
         ''' <summary>Ctrl+V fills the cells from the current one with tab-separated lines.</summary>
         Private Sub View_KeyDown(sender As Object, e As KeyEventArgs)
+            If e.KeyCode = Keys.Delete AndAlso Not View.IsCurrentCellInEditMode Then
+                e.Handled = True
+                DeleteCurrentRow()
+            End If
             If Not (e.Control AndAlso e.KeyCode = Keys.V) OrElse m_Locked OrElse Not Clipboard.ContainsText() Then Return
             e.Handled = True
             Dim cur As DataGridViewCell = View.CurrentCell

@@ -261,7 +261,7 @@ Public Class form_PartNumber
             tb_Descr.Text = Desc
             combo_Unit.Text = Unit
             num_Weight.Value = Weight
-            combo_Supplier.Text = BelongToSupplierID
+            combo_Supplier.SelectedIndex = combo_Supplier.FindString(BelongToSupplierID & ":")
             Me.PictureBox1.BackgroundImage = GetImageFromBytes(Picture)
         End If
     End Sub

@@ -50,10 +50,10 @@ End Module
 Public Class form_Login
     Inherits Form
 
-    Friend WithEvents tb_UserName As New TextBox With {.Location = New Point(80, 20), .Width = 180}
-    Friend WithEvents tb_Password As New TextBox With {.Location = New Point(80, 55), .Width = 180, .UseSystemPasswordChar = True}
-    Friend WithEvents bt_Login As New Button With {.Text = "登录", .Location = New Point(80, 95)}
-    Friend WithEvents bt_Cancel As New Button With {.Text = "取消", .Location = New Point(185, 95), .DialogResult = DialogResult.Cancel}
+    Friend WithEvents tb_UserName As New TextBox With {.Name = "tb_UserName", .Location = New Point(80, 20), .Width = 180}
+    Friend WithEvents tb_Password As New TextBox With {.Name = "tb_Password", .Location = New Point(80, 55), .Width = 180, .UseSystemPasswordChar = True}
+    Friend WithEvents bt_Login As New Button With {.Name = "bt_Login", .Text = "登录", .Location = New Point(80, 95)}
+    Friend WithEvents bt_Cancel As New Button With {.Name = "bt_Cancel", .Text = "取消", .Location = New Point(185, 95), .DialogResult = DialogResult.Cancel}
 
     Public Sub New()
         Text = "登录"

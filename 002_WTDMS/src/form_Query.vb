@@ -475,7 +475,7 @@ Public Class form_Query
 
                 strText = Grid_Conditions.Cell(i, COLS.字段_值).Text
                 If CheckTextIsValidSectionName(strText) = SECTION_TYPE.字段 Then
-                    strCOND += " " + GetRelOperatorSQL(strOpName, 1).TrimEnd("'"c, "%"c) + " " + strText + " "
+                    strCOND += " " + GetRelOperatorSQL(strOpName, 1).TrimEnd("'"c, "%"c, " "c) + " " + strText + " "
                 Else
                     strCOND += " " + GetRelOperatorSQL(strOpName, 1) + MySql.Data.MySqlClient.MySqlHelper.EscapeString(strText) + GetRelOperatorSQL(strOpName, 2) + " "
                 End If

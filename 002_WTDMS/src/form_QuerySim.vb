@@ -44,7 +44,7 @@ Public Class form_QuerySim
                               "`" & CPartNumber.m_COLS_NAME(3) & "`," & _
                               "`" & CPartNumber.m_COLS_NAME(4) & "`," & _
                               "`" & CPartNumber.m_COLS_NAME(5) & "`," & _
-                              "`" & CPartNumber.m_COLS_NAME(7) & "`"
+                              "`" & CPartNumber.m_COLS_NAME(7) & "`, `" & CPartNumber.m_COLS_NAME(0) & "`"
         query_sql = query_sql & " FROM `" & CPartNumber.cst_TABLE_NAME & "`"
         operator_index = combo_Operate.SelectedIndex
         If (combo_Operate.Text.Length > 0) And (combo_Section.Text.Length > 0) And (tb_Value.Text.Length > 0) Then
