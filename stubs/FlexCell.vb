@@ -215,7 +215,18 @@ Namespace FlexCell
             Public Locked As Boolean
         End Class
 
-        Friend ReadOnly View As New DataGridView
+        ''' <summary>The DataGridView, taking Ctrl+V and Delete before it starts editing a cell.</summary>
+        Friend Class KeyedView
+            Inherits DataGridView
+            Friend Owner As Grid
+
+            Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+                If Not IsCurrentCellInEditMode AndAlso Owner.CommandKey(keyData) Then Return True
+                Return MyBase.ProcessCmdKey(msg, keyData)
+            End Function
+        End Class
+
+        Friend ReadOnly View As New KeyedView
         Friend ReadOnly Merges As New List(Of Rectangle)
         ' One entry for each grid row, Nothing until a cell of that row is written.
         Private ReadOnly m_Cells As New List(Of Dictionary(Of Integer, CellData))
@@ -242,6 +253,7 @@ Namespace FlexCell
         Public MouseCol As Integer = -1
 
         Public Sub New()
+            View.Owner = Me
             View.Dock = DockStyle.Fill
             View.VirtualMode = True
             View.AllowUserToAddRows = False
@@ -260,7 +272,6 @@ Namespace FlexCell
                                                 End Sub
             AddHandler View.ColumnHeaderMouseClick, AddressOf View_ColumnHeaderMouseClick
             AddHandler View.DataError, Sub(s, e) e.ThrowException = False
-            AddHandler View.KeyDown, AddressOf View_KeyDown
             AddHandler View.MouseDown, Sub(s, e) TrackMouse(e)
             AddHandler View.MouseMove, Sub(s, e)
                                            TrackMouse(e)
@@ -328,7 +339,10 @@ Namespace FlexCell
             Next
             For c As Integer = 0 To value - 1
                 View.Columns(c).Frozen = c < m_FixedCols
-                View.Columns(c).AutoSizeMode = If(m_ExtendLastCol AndAlso c = value - 1, DataGridViewAutoSizeColumnMode.Fill, DataGridViewAutoSizeColumnMode.NotSet)
+                Dim mode As DataGridViewAutoSizeColumnMode = If(m_ExtendLastCol AndAlso c = value - 1, DataGridViewAutoSizeColumnMode.Fill, DataGridViewAutoSizeColumnMode.NotSet)
+            ' A column that stops filling the grid's width gets its own width back.
+            If View.Columns(c).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill AndAlso mode <> DataGridViewAutoSizeColumnMode.Fill Then View.Columns(c).Width = New DataGridViewTextBoxColumn().Width
+            View.Columns(c).AutoSizeMode = mode
             Next
             RefreshHeaders()
         End Sub
@@ -607,7 +621,7 @@ Namespace FlexCell
             View.Invalidate()
         End Sub
 
-        ''' <summary>The Delete key deletes the current row of a bound grid, unless BeforeUserDeleteRow cancels.</summary>
+        ''' <summary>Deletes the current row of a bound grid, unless BeforeUserDeleteRow cancels.</summary>
         Private Sub DeleteCurrentRow()
             Dim cur As DataGridViewCell = View.CurrentCell
             If m_Bound Is Nothing OrElse m_Locked OrElse cur Is Nothing OrElse cur.RowIndex + 1 < m_FixedRows Then Return
@@ -679,18 +693,23 @@ Namespace FlexCell
             If cur IsNot Nothing Then RaiseEvent RowColChange(Me, New RowColChangeEventArgs With {.Row = cur.RowIndex + 1, .Col = cur.ColumnIndex})
         End Sub
 
-        ''' <summary>Ctrl+V fills the cells from the current one with tab-separated lines.</summary>
-        Private Sub View_KeyDown(sender As Object, e As KeyEventArgs)
-            If e.KeyCode = Keys.Delete AndAlso Not View.IsCurrentCellInEditMode Then
-                e.Handled = True
+        ''' <summary>Delete deletes the current row of a bound grid; Ctrl+V pastes.</summary>
+        Friend Function CommandKey(keyData As Keys) As Boolean
+            If keyData = Keys.Delete AndAlso m_Bound IsNot Nothing Then
                 DeleteCurrentRow()
+                Return True
             End If
-            If Not (e.Control AndAlso e.KeyCode = Keys.V) OrElse m_Locked OrElse Not Clipboard.ContainsText() Then Return
-            e.Handled = True
+            If keyData <> (Keys.Control Or Keys.V) OrElse m_Locked Then Return False
+            Paste()
+            Return True
+        End Function
+
+        ''' <summary>Fills the cells from the current one with the clipboard's tab-separated lines.</summary>
+        Private Sub Paste()
             Dim cur As DataGridViewCell = View.CurrentCell
             Dim row0 As Integer = Math.Max(If(cur Is Nothing, 0, cur.RowIndex + 1), m_FixedRows)
             Dim col0 As Integer = Math.Max(If(cur Is Nothing, 0, cur.ColumnIndex), m_FixedCols)
-            Dim lines() As String = Clipboard.GetText().Replace(vbCr, "").TrimEnd(CChar(vbLf)).Split(CChar(vbLf))
+            Dim lines() As String = If(Clipboard.GetText(), "").Replace(vbCr, "").TrimEnd(CChar(vbLf)).Split(CChar(vbLf))
             For i As Integer = 0 To lines.Length - 1
                 Dim fields() As String = lines(i).Split(CChar(vbTab))
                 For j As Integer = 0 To fields.Length - 1

@@ -102,10 +102,10 @@ Public Class PartNumberTests
 
     <Fact>
     Public Sub NewClearsTheFields()
-        AddPart("P-6", "电阻", "10K")
+        AddPart("P-6", "电阻", "10K", "01")
         Query("P-6")
         Click(m_Form, "bt_New")
-        Assert.Equal("", Box("tb_PartNumber").Text & Box("tb_Name").Text & Box("tb_Descr").Text)
+        Assert.Equal("", Box("tb_PartNumber").Text & Box("tb_Name").Text & Box("tb_Descr").Text & Ctl(Of ComboBox)(m_Form, "combo_Supplier").Text)
         Assert.Equal("pcs", Ctl(Of ComboBox)(m_Form, "combo_Unit").Text)
     End Sub
 

@@ -96,11 +96,17 @@ Friend Module TestKit
         Raise(grid, "OnMouseDoubleClick", MouseOver(grid, row, col, MouseButtons.Left))
     End Sub
 
+    ''' <summary>A key pressed on the grid, as the window passes it on.</summary>
+    Public Sub PressKey(grid As FlexCell.Grid, keyData As Keys)
+        grid.Controls(0).GetType().GetMethod("ProcessCmdKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid.Controls(0), {New Message(), keyData})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Ctrl+V on the grid at the cell, as from rows copied out of a spreadsheet.</summary>
     Public Sub Paste(grid As FlexCell.Grid, row As Integer, col As Integer, text As String)
         Clipboard.SetText(text)
         grid.Cell(row, col).SetFocus()
-        Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.V))
+        PressKey(grid, Keys.Control Or Keys.V)
     End Sub
 
 End Module

@@ -271,7 +271,7 @@ Public Class form_PartNumber
         tb_Descr.Text = ""
         combo_Unit.Text = "pcs"
         num_Weight.Value = 0.0
-        combo_Supplier.Text = ""
+        combo_Supplier.SelectedIndex = -1
         Me.PictureBox1.BackgroundImage = Nothing
     End Sub
 
