@@ -10,7 +10,7 @@ schema=001_WTDMS/src/WTDMS.sql
 
 setup() {
   local packages="mono-runtime mono-devel libmono-system-windows-forms4.0-cil libmono-system-data4.0-cil
-    libmono-system-xml-linq4.0-cil mariadb-server xvfb xauth"
+    libmono-system-xml-linq4.0-cil mariadb-server xvfb xauth fonts-wqy-zenhei"
   if ! dpkg -s $packages >/dev/null 2>&1; then
     apt-get update -qq
     DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $packages >/dev/null
