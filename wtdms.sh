@@ -3,7 +3,7 @@
 #                   test database (wtdms_test) under Xvfb.
 # ./wtdms.sh start  builds and starts the program on the database wtdms, loading the schema when
 #                   the database is absent.
-# Both install what is missing (Mono, MariaDB, Xvfb) and start MariaDB first.
+# Both install what is missing (Mono, MariaDB, Xvfb, a Chinese font) and start MariaDB first.
 set -euo pipefail
 cd "$(dirname "$0")"
 schema=001_WTDMS/src/WTDMS.sql
