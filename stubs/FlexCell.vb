@@ -241,6 +241,7 @@ Namespace FlexCell
         Private m_LeftCell As LeaveCellEventArgs
         ' Above 0 while the grid or the code sets widths: ColWidthChange tells of the user's resizing.
         Private m_Layout As Integer
+        Private m_BoldFont As Font
 
         Public AllowUserSort As Boolean
         Public DisplayFocusRect As Boolean = True
@@ -468,9 +469,14 @@ Namespace FlexCell
         Private Sub View_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs)
             Dim r As Integer = e.RowIndex + 1
             e.CellStyle.BackColor = GetBackColor(r, e.ColumnIndex)
-            If BoldFixedCell AndAlso IsFixed(r, e.ColumnIndex) Then e.CellStyle.Font = New Font(View.Font, FontStyle.Bold)
-            If Not DisplayFocusRect Then e.CellStyle.SelectionBackColor = e.CellStyle.BackColor
-            If Not DisplayFocusRect Then e.CellStyle.SelectionForeColor = e.CellStyle.ForeColor
+            If BoldFixedCell AndAlso IsFixed(r, e.ColumnIndex) Then
+                If m_BoldFont Is Nothing Then m_BoldFont = New Font(View.Font, FontStyle.Bold)
+                e.CellStyle.Font = m_BoldFont
+            End If
+            If Not DisplayFocusRect Then
+                e.CellStyle.SelectionBackColor = e.CellStyle.BackColor
+                e.CellStyle.SelectionForeColor = e.CellStyle.ForeColor
+            End If
         End Sub
 #End Region
 

@@ -56,6 +56,12 @@ Public Class CMSQL_Interface
         End Try
     End Function
 
+    Private Shared Sub AddParameters(cmd As MySql.Data.MySqlClient.MySqlCommand, ParamName() As String, ParamValue() As Object)
+        For i As Integer = 0 To If(ParamName Is Nothing, 0, ParamName.Length) - 1
+            cmd.Parameters.AddWithValue(ParamName(i), ParamValue(i))
+        Next
+    End Sub
+
     Public Function ExeCommand(strExe As String) As Boolean
         Return ExeCommandWithParamters(strExe, {}, {})
     End Function
@@ -63,9 +69,7 @@ Public Class CMSQL_Interface
     Public Function ExeCommandWithParamters(strExe As String, ByRef ParamName() As String, ByRef ParamValue() As Object) As Boolean
         Try
             Using conn As New MySql.Data.MySqlClient.MySqlConnection(m_ConnectionString), cmd As New MySql.Data.MySqlClient.MySqlCommand(strExe, conn)
-                For i As Integer = 0 To ParamName.Length - 1
-                    cmd.Parameters.AddWithValue(ParamName(i), ParamValue(i))
-                Next
+                AddParameters(cmd, ParamName, ParamValue)
                 conn.Open()
                 cmd.ExecuteNonQuery()
             End Using
@@ -79,9 +83,7 @@ Public Class CMSQL_Interface
     Public Function DataReader(strSelect As String, ByRef valueTable() As Object, Optional ParamName() As String = Nothing, Optional ParamValue() As Object = Nothing) As Boolean
         Try
             Using conn As New MySql.Data.MySqlClient.MySqlConnection(m_ConnectionString), cmd As New MySql.Data.MySqlClient.MySqlCommand(strSelect, conn)
-                For i As Integer = 0 To If(ParamName Is Nothing, 0, ParamName.Length) - 1
-                    cmd.Parameters.AddWithValue(ParamName(i), ParamValue(i))
-                Next
+                AddParameters(cmd, ParamName, ParamValue)
                 conn.Open()
                 Using reader As MySql.Data.MySqlClient.MySqlDataReader = cmd.ExecuteReader()
                     valueTable = Nothing
