@@ -122,7 +122,7 @@ Namespace FlexCell
                 Return m_Grid.View.Columns(m_Col).Width
             End Get
             Set(value As Integer)
-                m_Grid.Layout(Sub() m_Grid.View.Columns(m_Col).Width = value)
+                m_Grid.Layout(Sub() m_Grid.View.Columns(m_Col).Width = Math.Max(value, m_Grid.View.Columns(m_Col).MinimumWidth))
             End Set
         End Property
     End Class
@@ -339,11 +339,16 @@ Namespace FlexCell
                 End If
             Next
             For c As Integer = 0 To value - 1
-                View.Columns(c).Frozen = c < m_FixedCols
-                Dim mode As DataGridViewAutoSizeColumnMode = If(m_ExtendLastCol AndAlso c = value - 1, DataGridViewAutoSizeColumnMode.Fill, DataGridViewAutoSizeColumnMode.NotSet)
-            ' A column that stops filling the grid's width gets its own width back.
-            If View.Columns(c).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill AndAlso mode <> DataGridViewAutoSizeColumnMode.Fill Then View.Columns(c).Width = New DataGridViewTextBoxColumn().Width
-            View.Columns(c).AutoSizeMode = mode
+                Dim column As DataGridViewColumn = View.Columns(c)
+                column.Frozen = c < m_FixedCols
+                Dim fill As Boolean = m_ExtendLastCol AndAlso c = value - 1
+                If fill <> (column.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill) Then
+                    ' A filling column is never narrower than its own width, and gets it back when it stops filling.
+                    Dim width As Integer = If(fill, column.Width, column.MinimumWidth)
+                    column.MinimumWidth = If(fill, width, New DataGridViewTextBoxColumn().MinimumWidth)
+                    column.AutoSizeMode = If(fill, DataGridViewAutoSizeColumnMode.Fill, DataGridViewAutoSizeColumnMode.NotSet)
+                    column.Width = width
+                End If
             Next
             RefreshHeaders()
         End Sub
@@ -697,6 +702,13 @@ Namespace FlexCell
             Dim cur As DataGridViewCell = View.CurrentCell
             m_LeftCell = If(cur Is Nothing, Nothing, New LeaveCellEventArgs With {.Row = cur.RowIndex + 1, .Col = cur.ColumnIndex})
             If cur IsNot Nothing Then RaiseEvent RowColChange(Me, New RowColChangeEventArgs With {.Row = cur.RowIndex + 1, .Col = cur.ColumnIndex})
+        End Sub
+
+        ''' <summary>Leaving the grid leaves its current cell too, once the edit is committed.</summary>
+        Protected Overrides Sub OnLeave(e As EventArgs)
+            EndCurrentEdit()
+            If m_LeftCell IsNot Nothing Then RaiseEvent LeaveCell(Me, m_LeftCell)
+            MyBase.OnLeave(e)
         End Sub
 
         ''' <summary>Delete deletes the current row of a bound grid; Ctrl+V pastes.</summary>

@@ -54,6 +54,7 @@ Public Class PartNumberTests
         Assert.Equal(1.5D, Ctl(Of NumericUpDown)(m_Form, "num_Weight").Value)
         Assert.Equal("02:富士", Ctl(Of ComboBox)(m_Form, "combo_Supplier").Text)
         Assert.Null(Ctl(Of PictureBox)(m_Form, "PictureBox1").BackgroundImage)
+        Assert.Equal("", Query("P-X") & Ctl(Of ComboBox)(m_Form, "combo_Supplier").Text)
     End Sub
 
     <Fact>
@@ -117,6 +118,10 @@ Public Class PartNumberTests
         Query("P-7")
         Dim box As PictureBox = Ctl(Of PictureBox)(m_Form, "PictureBox1")
         Assert.Equal(New Size(box.Width, box.Width \ 2), box.BackgroundImage.Size)
+        Click(m_Form, "bt_New")
+        Assert.Single(Save("P-7", "图", "新"))
+        Query("P-7")
+        Assert.NotNull(box.BackgroundImage)
     End Sub
 
     <Fact>
@@ -133,12 +138,15 @@ Public Class PartNumberTests
     <Fact>
     Public Sub PastedRowsAreNumberedAndAClickedRowFillsTheFields()
         Dim g As FlexCell.Grid = Grid()
-        Paste(g, 1, 1, "B-1" & vbTab & "名1" & vbTab & "述1" & vbTab & "pcs" & vbTab & "0.5" & vbCrLf & "B-2" & vbTab & "名2" & vbTab & "述2" & vbTab & "pcs" & vbTab & "2" & vbCrLf)
+        Paste(g, 1, 1, "B-1" & vbTab & "名1" & vbTab & "述1" & vbTab & "pcs" & vbTab & "0.005" & vbCrLf & "B-2" & vbTab & "名2" & vbTab & "述2" & vbTab & "pcs" & vbTab & "0.002" & vbCrLf)
         Assert.Equal({"1", "2", ""}, {g.Cell(1, 0).Text, g.Cell(2, 0).Text, g.Cell(3, 0).Text})
+        ClickCell(g, 1, 3)
         ClickCell(g, 2, 3)
         Assert.Equal("2 , 3", Box("tb_CurrentLocation").Text)
         Assert.Equal("2", Box("tb_SelectedRow").Text)
         Assert.Equal("B-2 名2 述2", Box("tb_PartNumber").Text & " " & Box("tb_Name").Text & " " & Box("tb_Descr").Text)
+        Assert.Empty(Messages(Sub() Click(m_Form, "bt_Save")))
+        Assert.Equal(0.002, Value("SELECT `单重` FROM `料号表` WHERE `料号PN` = 'B-2'"))
     End Sub
 
     <Fact>
@@ -198,15 +206,21 @@ Public Class PartNumberTests
     End Sub
 
     <Fact>
-    Public Sub PositionAndRecentEntriesAreKept()
+    Public Sub PositionAndRecentEntriesAreKeptWhenTheMainWindowCloses()
+        Dim unique As String = Now.Ticks.ToString()
+        Dim main As New form_Main
+        main.Show()
+        main.MainMenuStrip.Items(0).PerformClick()
+        m_Form.Dispose()
+        m_Form = CType(main.OwnedForms(0), form_PartNumber)
         m_Form.Location = New Point(123, 45)
-        Save("F-1", "最近名称", "最近描述")
-        m_Form.Close()
+        Save("F" & unique, "名" & unique, "述" & unique)
+        main.Close()
         m_Form = Open(Of form_PartNumber)()
         Assert.Equal(New Point(123, 45), m_Form.Location)
-        Assert.Contains("F-1", Box("tb_PartNumber").AutoCompleteCustomSource.Cast(Of String)())
-        Assert.Contains("最近名称", Box("tb_Name").AutoCompleteCustomSource.Cast(Of String)())
-        Assert.Contains("最近描述", Box("tb_Descr").AutoCompleteCustomSource.Cast(Of String)())
+        Assert.Contains("F" & unique, Box("tb_PartNumber").AutoCompleteCustomSource.Cast(Of String)())
+        Assert.Contains("名" & unique, Box("tb_Name").AutoCompleteCustomSource.Cast(Of String)())
+        Assert.Contains("述" & unique, Box("tb_Descr").AutoCompleteCustomSource.Cast(Of String)())
     End Sub
 
 End Class

@@ -80,7 +80,8 @@ Public Class QuerySimTests
         Assert.Equal("查询条数: 1, 总条数: 2, 最小序号: 2, 最大序号:3", Ctl(Of Label)(m_Form, "lbl_Information").Text)
         Grid().Cell(1, 2).SetFocus()
         Assert.Equal("当前条: 1, 当前序号: 3", Ctl(Of Label)(m_Form, "lbl_Select").Text)
-        Advanced("料号PN", "等于", "A1")
+        Advanced("料号PN", "大于", "0")
+        Assert.StartsWith("查询条数: 2,", Ctl(Of Label)(m_Form, "lbl_Information").Text)
         Grid().Cell(1, 1).SetFocus()
         Assert.Equal("当前条: 1, 当前序号: 2", Ctl(Of Label)(m_Form, "lbl_Select").Text)
     End Sub

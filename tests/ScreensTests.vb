@@ -128,6 +128,13 @@ Public Class ScreensTests
             Assert.Empty(Messages(Sub() Click(f, "bt_Query")))
             Assert.Equal("共 2 条", Ctl(Of Label)(f, "lblItemCount").Text)
             Assert.Equal({"A'1", "B2"}, {Grid(f, "grid_Result").Cell(1, 1).Text, Grid(f, "grid_Result").Cell(2, 1).Text})
+            Dim g As FlexCell.Grid = Grid(f, "Grid_Conditions")
+            g.Cell(1, 4).SetFocus()
+            CType(g.Controls(0), DataGridView).BeginEdit(False)
+            g.ComboBox(4).Text = "C3"
+            Ctl(Of Button)(f, "bt_Query").Select()
+            Application.DoEvents()
+            Assert.Contains("WHERE 料号表.料号PN = 'C3'", Ctl(Of TextBox)(f, "txt_SQL").Text)
         End Using
     End Sub
 

@@ -57,6 +57,10 @@ Public Class StartTests
             Assert.Empty(texts)
             Assert.Equal(6, main.OwnedForms.Length)
         End Using
+        Current_Rights(COL_RIGHTS.用户管理) = 0
+        Using main As New form_Main
+            Assert.False(main.MainMenuStrip.Items.Cast(Of ToolStripItem)().Single(Function(item) item.Text = "用户管理").Enabled)
+        End Using
     End Sub
 
     <Fact>

@@ -32,8 +32,9 @@ Public Class CPartNumber
                          PartNumber, Name, Desc, Unit, Weight, Picture, SupplierID)
     End Function
 
+    ''' <summary>Picture Nothing keeps the stored picture.</summary>
     Public Function UpdateItem(PartNumber As String, Name As String, Desc As String, Unit As String, Weight As Double, Picture() As Byte, SupplierID As String) As ERROR_CODE
-        Return WriteItem("UPDATE `料号表` SET `物料名称` = @name, `规格描述` = @desc, `单位` = @unit, `单重` = @weight, `图片` = @pic, `供应商ID` = @supplier WHERE `料号PN` = @pn",
+        Return WriteItem("UPDATE `料号表` SET `物料名称` = @name, `规格描述` = @desc, `单位` = @unit, `单重` = @weight, `图片` = IFNULL(@pic, `图片`), `供应商ID` = @supplier WHERE `料号PN` = @pn",
                          PartNumber, Name, Desc, Unit, Weight, Picture, SupplierID)
     End Function
 

@@ -247,7 +247,7 @@ Public Class form_PartNumber
         tb_Descr.Text = ""
         combo_Unit.Text = ""
         num_Weight.Value = 0.0
-        combo_Supplier.Text = ""
+        combo_Supplier.SelectedIndex = -1
         Me.PictureBox1.BackgroundImage = Nothing
 
         Dim Name = ""
@@ -330,7 +330,7 @@ Public Class form_PartNumber
         tb_Name.Text = grid_ImportPartNoList.Cell(AutoImport_CurrentRow, 2).Text
         tb_Descr.Text = grid_ImportPartNoList.Cell(AutoImport_CurrentRow, 3).Text
         combo_Unit.Text = "Pcs"
-        num_Weight.Text = grid_ImportPartNoList.Cell(AutoImport_CurrentRow, 5).Text
+        num_Weight.Value = Val(grid_ImportPartNoList.Cell(AutoImport_CurrentRow, 5).Text)
     End Sub
     '窗口启动
     Private Sub grid_ImportPartNoList_Load(sender As Object, e As EventArgs) Handles grid_ImportPartNoList.Load
@@ -362,7 +362,7 @@ Public Class form_PartNumber
                     If Val(grid_ImportPartNoList.Cell(i, 5).Text) < 0.01 Then
                         grid_ImportPartNoList.Cell(i, 5).Text = "0.01"
                     End If
-                    num_Weight.Text = grid_ImportPartNoList.Cell(AutoImport_CurrentRow, 5).Text
+                    num_Weight.Value = Val(grid_ImportPartNoList.Cell(AutoImport_CurrentRow, 5).Text)
 
                     grid_ImportPartNoList.Cell(i, 7).Text = i
                     grid_ImportPartNoList.Cell(i, 8).Text = "OK"

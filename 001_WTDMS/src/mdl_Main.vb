@@ -92,11 +92,18 @@ Public Class form_Main
         AddScreen("料号查询", Function() New form_QuerySim)
         AddScreen("物料库存查询", Function() New Form_QueryStorage)
         AddScreen("系统记录", Function() New Form_SysLog)
-        AddScreen("用户管理", Function() New form_UserManage)
+        AddScreen("用户管理", Function() New form_UserManage).Enabled = (Current_Rights(COL_RIGHTS.用户管理) And RIGHTS.READ) <> 0
         AddScreen("数据库查询", Function() New form_Query)
     End Sub
 
-    Private Sub AddScreen(title As String, create As Func(Of Form))
-        MenuStrip1.Items.Add(title, Nothing, Sub(sender, e) create().Show(Me))
+    Private Function AddScreen(title As String, create As Func(Of Form)) As ToolStripItem
+        Return MenuStrip1.Items.Add(title, Nothing, Sub(sender, e) create().Show(Me))
+    End Function
+
+    ''' <summary>Mono closes the main window without closing the screens it owns, so it closes them first.</summary>
+    Private Sub form_Main_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        For Each screen As Form In OwnedForms
+            screen.Close()
+        Next
     End Sub
 End Class

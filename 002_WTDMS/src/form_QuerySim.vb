@@ -96,6 +96,10 @@ Public Class form_QuerySim
     Private Sub bt_Query_Click(sender As System.Object, e As System.EventArgs) Handles bt_Query.Click
         m_QuickMode = False
         SetDataBinding()
+
+        If GetTableInformation() Then
+            ShowCurrSelectInformation(-1)
+        End If
     End Sub
 
     Private Sub form_QuerySim_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load

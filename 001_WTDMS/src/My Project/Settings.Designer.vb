@@ -61,7 +61,7 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("366")>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("427")>
         Public Property FORM_QUERYSIM_WIDHT() As Integer
             Get
                 Return CType(Me("FORM_QUERYSIM_WIDHT"), Integer)
@@ -71,7 +71,7 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("504")>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("588")>
         Public Property FORM_QUERYSIM_HEIGHT() As Integer
             Get
                 Return CType(Me("FORM_QUERYSIM_HEIGHT"), Integer)
@@ -111,7 +111,7 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("452")>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("527")>
         Public Property FORM_QUERYSTORAGE_WIDTH() As Integer
             Get
                 Return CType(Me("FORM_QUERYSTORAGE_WIDTH"), Integer)
@@ -121,7 +121,7 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("448")>
+        <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("523")>
         Public Property FORM_QUERYSTORAGE_HEIGHT() As Integer
             Get
                 Return CType(Me("FORM_QUERYSTORAGE_HEIGHT"), Integer)
