@@ -65,6 +65,8 @@ Public Class PartNumberTests
         Assert.Equal("01", Value("SELECT `供应商ID` FROM `料号表` WHERE `料号PN` = 'P-2'"))
         Assert.Single(Ctl(Of ListBox)(m_Form, "lstb_Log").Items)
         Assert.Equal("料号表", Value("SELECT `数据表` FROM `系统记录表`"))
+        Assert.Empty(Save("P-8", "电感", "1uH"))
+        Assert.Equal("", Value("SELECT `供应商ID` FROM `料号表` WHERE `料号PN` = 'P-8'"))
     End Sub
 
     <Fact>
@@ -154,11 +156,16 @@ Public Class PartNumberTests
         AddPart("A-1", "旧", "旧")
         Dim g As FlexCell.Grid = Grid()
         Paste(g, 1, 1, "A-1" & vbTab & "名1" & vbTab & "述1" & vbTab & "pcs" & vbTab & "0.5" & vbLf & "A-2" & vbTab & "名2" & vbTab & "述2" & vbTab & "pcs" & vbTab & "0")
+        Assert.Contains("当前料号已经存在", Assert.Single(Answering(DialogResult.Cancel, Sub() Click(m_Form, "btn_ImportAll"))))
+        Assert.Equal({"", "OK"}, {g.Cell(1, 8).Text, g.Cell(2, 8).Text})
         Ctl(Of CheckBox)(m_Form, "cb_AutoOverWrite").Checked = True
         Assert.Empty(Messages(Sub() Click(m_Form, "btn_ImportAll")))
         Assert.Equal("名1,名2", Value("SELECT GROUP_CONCAT(`物料名称` ORDER BY `料号PN`) FROM `料号表`"))
+        Assert.Equal("01,01", Value("SELECT GROUP_CONCAT(`供应商ID` ORDER BY `料号PN`) FROM `料号表`"))
         Assert.Equal(0.01, Value("SELECT `单重` FROM `料号表` WHERE `料号PN` = 'A-2'"))
-        Assert.Equal("OK", g.Cell(2, 8).Text)
+        Assert.Equal("OK", g.Cell(1, 8).Text)
+        Assert.Empty(Save("A-3", "名3", "述3"))
+        Assert.Equal("", Value("SELECT `供应商ID` FROM `料号表` WHERE `料号PN` = 'A-3'"))
     End Sub
 
     Private Shared Function Rows(prefix As String, count As Integer) As String
@@ -169,7 +176,9 @@ Public Class PartNumberTests
     Public Sub BatchImportAddsRowsInTransactionsOfFifty()
         Dim g As FlexCell.Grid = Grid()
         Paste(g, 1, 1, Rows("C-", 60))
+        g.Cell(60, 5).Text = ""
         Assert.Equal("导入成功", Assert.Single(Messages(Sub() Click(m_Form, "Button2"))))
+        Assert.Equal(0.0, Value("SELECT `单重` FROM `料号表` WHERE `料号PN` = 'C-60'"))
         Assert.Equal(60L, Value("SELECT COUNT(*) FROM `料号表`"))
         Assert.Equal("O'Neil\60", Value("SELECT `物料名称` FROM `料号表` WHERE `料号PN` = 'C-60'"))
         Assert.Equal(2L, Value("SELECT COUNT(*) FROM `系统记录表` WHERE `内容` LIKE 'TRANSACTION:%'"))

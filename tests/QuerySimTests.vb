@@ -90,9 +90,12 @@ Public Class QuerySimTests
     Public Sub DoubleClickCopiesTheCell()
         AddPart("A1", "甲", "一")
         AddPart("B2", "乙", "二")
+        AddPart("C3", "丙", "")
         Quick("", "", "")
         Clipboard.SetText("-")
         DoubleClickCell(Grid(), 2, 3)
+        Assert.Equal("二", Clipboard.GetText())
+        DoubleClickCell(Grid(), 3, 3)
         Assert.Equal("二", Clipboard.GetText())
     End Sub
 

@@ -139,6 +139,30 @@ Public Class ScreensTests
     End Sub
 
     <Fact>
+    Public Sub QueryFormFollowsTheTickedTablesAndTheTypedTable()
+        AddPart("A1", "甲", "一")
+        Using f As form_Query = Open(Of form_Query)()
+            Dim tables As CheckedListBox = Ctl(Of CheckedListBox)(f, "clb_Table")
+            tables.SetItemChecked(tables.Items.IndexOf("料号表"), True)
+            Assert.Equal("SELECT * FROM `料号表`", Ctl(Of TextBox)(f, "txt_SQL").Text)
+            Assert.Empty(Messages(Sub() Click(f, "bt_Query")))
+            Assert.Equal("共 1 条", Ctl(Of Label)(f, "lblItemCount").Text)
+            Dim g As FlexCell.Grid = Grid(f, "Grid_Conditions")
+            Dim listAt = Function(text As String)
+                             g.Cell(1, 2).Text = text
+                             g.Cell(1, 3).SetFocus()
+                             g.Cell(1, 2).SetFocus()
+                             Return String.Join(",", g.ComboBox(2).Items.Cast(Of String)())
+                         End Function
+            Assert.Equal("料号表", listAt(""))
+            tables.SetItemChecked(tables.Items.IndexOf("仓库表"), True)
+            Assert.Contains("仓库表", listAt(""))
+            Assert.StartsWith("料号表.序号,料号表.料号PN", listAt("料号表.料号PN"))
+            Assert.Equal("仓库表.序号,仓库表.仓库名称", listAt("仓库表.仓库名称"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub QueryFormFillsAFieldAndMarksAWrongRowRed()
         Using f As form_Query = QueryForm()
             Dim g As FlexCell.Grid = Grid(f, "Grid_Conditions")

@@ -65,6 +65,7 @@ Public Class form_PartNumber
                 MsgBox("查询""供应商ID""失败")
             End If
         Else
+            Me.strSupplierID = ""
             combo_Supplier.BackColor = Color.White
         End If
 
@@ -134,7 +135,14 @@ Public Class form_PartNumber
     Private Sub bt_Browse_Click(sender As Object, e As EventArgs) Handles bt_Browse.Click '浏览
         Dim myDialog As New OpenFileDialog
         If (myDialog.ShowDialog() = DialogResult.OK) Then
-            PictureBox1.BackgroundImage = Image.FromFile(myDialog.FileName)
+            Dim oldImage As Image = PictureBox1.BackgroundImage
+            Try
+                PictureBox1.BackgroundImage = Image.FromFile(myDialog.FileName)
+            Catch ex As Exception
+                MsgBox("获取图像失败!")
+                Return
+            End Try
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         Else
             Return
         End If
@@ -224,7 +232,7 @@ Public Class form_PartNumber
             Dim count As Integer = 0
             err = m_PartNumber.QueryInformation(count, min, max)
             If err = ERROR_CODE.SUCCESS Then
-                m_PartNumber.QueryItemIndex(tb_PartNumber.Text, index)
+                err = m_PartNumber.QueryItemIndex(tb_PartNumber.Text, index)
                 If err = ERROR_CODE.SUCCESS Then
                     lbl_QueryInfo.Text = "保存序号: " & index & ", 最小序号: " & min & ", 最大序号: " & max & ", 总条数: " & count
                     AddLog("成功添加: " & index & "," & tb_PartNumber.Text & "," & tb_Name.Text & "," & tb_Descr.Text & "," & combo_Unit.Text & "," & num_Weight.Value & "," & strSupplierID)
@@ -276,7 +284,7 @@ Public Class form_PartNumber
     End Sub
 
     Private Sub form_PartNumber_LocationChanged(sender As Object, e As EventArgs) Handles Me.LocationChanged
-        If m_InitOver = True Then
+        If m_InitOver = True AndAlso Me.WindowState <> FormWindowState.Minimized Then
             My.Settings.FORM_PARTNUMBER_X = Me.Left
             My.Settings.FORM_PARTNUMBER_Y = Me.Top
             My.Settings.Save()
@@ -299,7 +307,8 @@ Public Class form_PartNumber
                 cam = Nothing
             End If
         Catch ex As Exception
-
+            chk_EnableCam.Checked = False
+            MsgBox("打开摄像头失败: " & ex.Message)
         End Try
     End Sub
 
@@ -365,9 +374,9 @@ Public Class form_PartNumber
                     num_Weight.Value = Val(grid_ImportPartNoList.Cell(AutoImport_CurrentRow, 5).Text)
 
                     grid_ImportPartNoList.Cell(i, 7).Text = i
-                    grid_ImportPartNoList.Cell(i, 8).Text = "OK"
-                    strSupplierID = "01"
+                    combo_Supplier.SelectedIndex = combo_Supplier.FindString("01:")
                     bt_Save.PerformClick()
+                    If lbl_QueryInfo.Text.Length > 0 Then grid_ImportPartNoList.Cell(i, 8).Text = "OK"
                 Else
                     Exit For
                 End If
@@ -411,7 +420,7 @@ Public Class form_PartNumber
             Else
 
                 cmdContent += m_PartNumber.GetAddItemCmd(grid_ImportPartNoList.Cell(i, 1).Text, grid_ImportPartNoList.Cell(i, 2).Text, grid_ImportPartNoList.Cell(i, 3).Text,
-                                                         grid_ImportPartNoList.Cell(i, 4).Text, CDbl(grid_ImportPartNoList.Cell(i, 5).Text), strSupplierID) & ";" & vbLf
+                                                         grid_ImportPartNoList.Cell(i, 4).Text, Val(grid_ImportPartNoList.Cell(i, 5).Text), strSupplierID) & ";" & vbLf
                 lstVal.Add(i)
                 If i Mod 50 = 0 Then
                     cmdContent = cmdContent & " COMMIT;"

@@ -86,7 +86,7 @@ Public Module mdl_SQLAccessManage
                 Catch ex As Exception
                     tmp_str = ""
                 End Try
-                If (strRow.Length > 0) Then strRow &= ","
+                If (col > 0) Then strRow &= ","
                 strRow &= tmp_str
             Next
             If (result.Length > 0) Then result &= ";"

@@ -196,7 +196,7 @@ Public Class Form_QueryStorage
                     If QueryStorageCount(StoreIndex, Grid1.Cell(i, COLS.料号).Text, Count) Then
                         Grid1.Cell(i, Col).Text = Count
                         TotalCount += Count
-                        Grid1.Cell(i, COLS.料号).BackColor = Color.Green
+                        If finish Then Grid1.Cell(i, COLS.料号).BackColor = Color.Green
                     Else
                         Grid1.Cell(i, COLS.料号).BackColor = Color.Red
                         finish = False
@@ -222,7 +222,7 @@ Public Class Form_QueryStorage
     End Sub
 
     Private Sub Form_QueryStorage_Resize(sender As Object, e As EventArgs) Handles Me.Resize
-        If (m_InitOver) Then
+        If (m_InitOver) AndAlso Me.WindowState <> FormWindowState.Minimized Then
             My.Settings.FORM_QUERYSTORAGE_WIDTH = Me.Width
             My.Settings.FORM_QUERYSTORAGE_HEIGHT = Me.Height
             My.Settings.FORM_QUERYSTORAGE_WINSTATE = Me.WindowState
@@ -231,7 +231,7 @@ Public Class Form_QueryStorage
     End Sub
 
     Private Sub Form_QueryStorage_LocationChanged(sender As Object, e As EventArgs) Handles Me.LocationChanged
-        If (m_InitOver) Then
+        If (m_InitOver) AndAlso Me.WindowState <> FormWindowState.Minimized Then
             My.Settings.FORM_QUERYSTORAGE_X = Me.Left
             My.Settings.FORM_QUERYSTORAGE_Y = Me.Top
             My.Settings.Save()

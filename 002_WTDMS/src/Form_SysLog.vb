@@ -42,8 +42,8 @@ Public Class Form_SysLog
         For nCount = 0 To m_Table.Rows.Count() - 1
 
             For i = 0 To m_Table.Columns.Count - 1
-                ' Data starts at grid row 1, below the header row.
-                Grid1.Cell(nRowIndex + 1, i).Text = m_Table.Rows(nCount)(i)
+                ' Data starts at grid row 1, below the header row. A null shows as empty text.
+                Grid1.Cell(nRowIndex + 1, i).Text = m_Table.Rows(nCount)(i) & ""
             Next
 
             nRowIndex = nRowIndex + 1
@@ -66,12 +66,12 @@ Public Class Form_SysLog
         Me.Height = My.Settings.FORM_SYSLOG_HEIGHT
 
 
-        ' From here on, every move or resize is saved to the settings.
+        ' From here on, every move or resize is saved to the settings, but for a minimize.
         m_InitOver = True
     End Sub
 
     Private Sub Form_SysLog_LocationChanged(sender As System.Object, e As System.EventArgs) Handles MyBase.LocationChanged
-        If m_InitOver = False Then
+        If m_InitOver = False OrElse Me.WindowState = FormWindowState.Minimized Then
             Return
         End If
 
@@ -81,7 +81,7 @@ Public Class Form_SysLog
     End Sub
 
     Private Sub Form_SysLog_Resize(sender As System.Object, e As System.EventArgs) Handles MyBase.Resize
-        If m_InitOver = False Then
+        If m_InitOver = False OrElse Me.WindowState = FormWindowState.Minimized Then
             Return
         End If
 

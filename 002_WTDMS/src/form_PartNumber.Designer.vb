@@ -105,6 +105,7 @@ Partial Class form_PartNumber
         '
         Me.num_Weight.DecimalPlaces = 3
         Me.num_Weight.Location = New System.Drawing.Point(107, 247)
+        Me.num_Weight.Maximum = New Decimal(New Integer() {10000000, 0, 0, 0})
         Me.num_Weight.Name = "num_Weight"
         Me.num_Weight.Size = New System.Drawing.Size(242, 21)
         Me.num_Weight.TabIndex = 4

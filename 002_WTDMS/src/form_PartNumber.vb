@@ -65,6 +65,7 @@ Public Class form_PartNumber
             End If
         Else
             ' A blank supplier is allowed.
+            strSupplierID = ""
             combo_Supplier.BackColor = Color.White
         End If
         '规格描述
@@ -117,16 +118,24 @@ Public Class form_PartNumber
     End Sub
 
     Private Sub bt_Browse_Click(sender As System.Object, e As System.EventArgs) Handles bt_Browse.Click
-        Dim fd As New OpenFileDialog
+        Using fd As New OpenFileDialog
 
-        ' Cancelling keeps the previous path and picture.
-        If fd.ShowDialog <> Windows.Forms.DialogResult.OK Then
-            Exit Sub
-        End If
+            ' Cancelling, or a file that is no picture, keeps the previous path and picture.
+            If fd.ShowDialog <> Windows.Forms.DialogResult.OK Then
+                Exit Sub
+            End If
 
-        tb_PicPath.Text = fd.FileName
-        ' Image.FromFile keeps the file open for as long as the image lives.
-        PictureBox1.BackgroundImage = Image.FromFile(tb_PicPath.Text)
+            Dim oldImage As Image = PictureBox1.BackgroundImage
+            Try
+                ' Image.FromFile keeps the file open for as long as the image lives.
+                PictureBox1.BackgroundImage = Image.FromFile(fd.FileName)
+            Catch ex As Exception
+                MsgBox("获取图像失败!")
+                Exit Sub
+            End Try
+            tb_PicPath.Text = fd.FileName
+            If oldImage IsNot Nothing Then oldImage.Dispose()
+        End Using
     End Sub
 
     Private Sub AddLog(text As String)
@@ -229,7 +238,7 @@ Public Class form_PartNumber
 
             If retError = ERROR_CODE.SUCCESS Then
 
-                m_PartNumber.QueryItemIndex(tb_PartNumber.Text, index)
+                retError = m_PartNumber.QueryItemIndex(tb_PartNumber.Text, index)
 
                 If retError = ERROR_CODE.SUCCESS Then
                     lbl_QueryInfo.Text = "保存序号: " & index & ", 最小序号: " & minindex & ", 最大序号: " & maxindex & ", 总条数: " & total
@@ -263,6 +272,7 @@ Public Class form_PartNumber
         num_Weight.Value = 0
         combo_Supplier.Text = ""
         tb_PicPath.Text = ""
+        If PictureBox1.BackgroundImage IsNot Nothing Then PictureBox1.BackgroundImage.Dispose()
         PictureBox1.BackgroundImage = Nothing
 
         Dim str_PartName As String = "" '物料名称
@@ -284,8 +294,9 @@ Public Class form_PartNumber
             tb_Descr.Text = str_Descr
             combo_Unit.Text = str_Unit
             ' Setting Value outside Minimum..Maximum throws, so the stored weight is clamped
-            ' first. With the default range of 0 to 100, a stored 250.5 kg shows as 100.
+            ' first.
             num_Weight.Value = Math.Min(Math.Max(CDec(dbl_Weight), num_Weight.Minimum), num_Weight.Maximum)
+            combo_Supplier.SelectedIndex = combo_Supplier.FindString(str_SupplierID & ":")
             PictureBox1.BackgroundImage = GetImageFromBytes(pic_Info)
         End If
     End Sub
@@ -300,13 +311,14 @@ Public Class form_PartNumber
         num_Weight.Value = 0
         combo_Supplier.Text = ""
         tb_PicPath.Text = ""
+        If PictureBox1.BackgroundImage IsNot Nothing Then PictureBox1.BackgroundImage.Dispose()
         PictureBox1.BackgroundImage = Nothing
     End Sub
 
     Private Sub form_PartNumber_LocationChanged(sender As Object, e As System.EventArgs) Handles Me.LocationChanged
         ' Setting Left and then Top in Load each raise LocationChanged. Without this flag, the
         ' first one would save the current Top over the stored Y before it is read.
-        If m_InitOver Then
+        If m_InitOver AndAlso Me.WindowState <> FormWindowState.Minimized Then
             My.Settings.FORM_PARTNUMBER_X = Me.Left
             My.Settings.FORM_PARTNUMBER_Y = Me.Top
             ' The position is written to disk on every move, so it survives an abnormal exit.

@@ -186,6 +186,8 @@ Public Class form_Query
     Private Sub clb_Table_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles clb_Table.ItemCheck
         Dim pNode As SECTION_UNIT = TableNameList(e.Index)
         pNode.check = e.NewValue
+        Grid_Conditions.ComboBox(COLS.字段).Items.Clear()
+        Grid_Conditions.ComboBox(COLS.字段_值).Items.Clear()
         SQLGenerateFromCondition()
     End Sub
 
@@ -259,7 +261,7 @@ Public Class form_Query
 
                 tblIndex = GetTableIndex(strPreTblName)
                 If tblIndex >= 0 Then
-                    If pCombo.Items.Count = 0 OrElse m_ComboDataType(col) <> COMBO_DATA_TYPE.section Then
+                    If pCombo.Items.Count = 0 OrElse m_ComboDataType(col) <> COMBO_DATA_TYPE.section OrElse Not CStr(pCombo.Items(0)).StartsWith(strPreTblName & ".") Then
                         Fill_ComboList(pCombo, strPreTblName, tblIndex, COMBO_DATA_TYPE.section)
                         m_ComboDataType(col) = COMBO_DATA_TYPE.section
                     End If
@@ -482,7 +484,7 @@ Public Class form_Query
             End If
         Next
 
-        strSQL = "SELECT " & strCOL & " FROM " & strTABLE
+        strSQL = "SELECT " & If(strCOL.Length > 0, strCOL, "*") & " FROM " & strTABLE
         If strCOND.Length > 0 Then
             strSQL = strSQL & " WHERE " & strCOND
         End If

@@ -236,7 +236,7 @@ Public Class form_QuerySim
                 current_col = Grid1.Selection.FirstCol
 
                 Grid1.Selection.ClearAll()
-                If (current_row >= 1) And (current_col >= 1) Then
+                If (current_row >= 1) And (current_col >= 1) AndAlso Grid1.Cell(current_row, current_col).Text.Length > 0 Then
                     Clipboard.SetText(Grid1.Cell(current_row, current_col).Text)
                 End If
 
@@ -257,7 +257,7 @@ Public Class form_QuerySim
     End Sub
 
     Private Sub form_QuerySim_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize
-        If m_InitOver Then
+        If m_InitOver AndAlso WindowState <> FormWindowState.Minimized Then
             My.Settings.FORM_QUERYSIM_WIDHT = Me.Width
             My.Settings.FORM_QUERYSIM_HEIGHT = Me.Height
             My.Settings.FORM_QUERYSIM_WINSTATE = Me.WindowState
@@ -267,7 +267,7 @@ Public Class form_QuerySim
     End Sub
 
     Private Sub form_QuerySim_LocationChanged(sender As Object, e As System.EventArgs) Handles Me.LocationChanged
-        If m_InitOver Then
+        If m_InitOver AndAlso WindowState <> FormWindowState.Minimized Then
             My.Settings.FORM_QUERYSIM_X = Me.Left
             My.Settings.FORM_QUERYSIM_Y = Me.Top
             My.Settings.Save()
