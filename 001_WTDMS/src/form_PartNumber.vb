@@ -99,9 +99,9 @@ Public Class form_PartNumber
         End If
     End Function
     Private Sub form_PartNumber_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        CGirdInfo.SaveRecentList("Recent_PN_PN", m_RecentList_PN)
-        CGirdInfo.SaveRecentList("Recent_PN_Name", m_RecentList_Name)
-        CGirdInfo.SaveRecentList("Recent_PN_Desc", m_RecentList_Desc)
+        CGridInfo.SaveRecentList("Recent_PN_PN", m_RecentList_PN)
+        CGridInfo.SaveRecentList("Recent_PN_Name", m_RecentList_Name)
+        CGridInfo.SaveRecentList("Recent_PN_Desc", m_RecentList_Desc)
         If cam IsNot Nothing Then
             cam.Dispose()
         End If
@@ -109,11 +109,11 @@ Public Class form_PartNumber
     End Sub
 
     Private Sub form_PartNumber_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CGirdInfo.LoadRecentList("Recent_PN_PN", m_RecentList_PN)
-        CGirdInfo.LoadRecentList("Recent_PN_Name", m_RecentList_Name)
-        CGirdInfo.LoadRecentList("Recent_PN_Desc", m_RecentList_Desc)
+        CGridInfo.LoadRecentList("Recent_PN_PN", m_RecentList_PN)
+        CGridInfo.LoadRecentList("Recent_PN_Name", m_RecentList_Name)
+        CGridInfo.LoadRecentList("Recent_PN_Desc", m_RecentList_Desc)
 
-        AddDataToSlqDic = New Dictionary(Of String, (String, Object()))
+        AddDataToSqlDic = New Dictionary(Of String, (String, Object()))
         tb_PartNumber.AutoCompleteCustomSource = m_RecentList_PN
         tb_Name.AutoCompleteCustomSource = m_RecentList_Name
         tb_Descr.AutoCompleteCustomSource = m_RecentList_Desc
@@ -407,10 +407,10 @@ Public Class form_PartNumber
         End If
     End Sub
 
-    Public AddDataToSlqDic As Dictionary(Of String, (String, Object()))
+    Public AddDataToSqlDic As Dictionary(Of String, (String, Object()))
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         strSupplierID = "01"
-        AddDataToSlqDic.Clear()
+        AddDataToSqlDic.Clear()
         Dim cmdContent As String = " START TRANSACTION;" & vbLf
         Dim lstVal As New List(Of Integer)
         Dim lastCount As Integer = grid_ImportPartNoList.Rows - 1

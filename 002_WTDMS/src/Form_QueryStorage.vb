@@ -87,7 +87,7 @@ Public Class Form_QueryStorage
         Grid1.Locked = True
 
         ' Runs after the warehouse columns exist, so saved widths can apply to them.
-        Call CGirdInfo.LoadGridInfo("物料库存查询", Grid1)
+        Call CGridInfo.LoadGridInfo("物料库存查询", Grid1)
         m_InitOver = True
     End Sub
 
@@ -218,7 +218,7 @@ Public Class Form_QueryStorage
     End Sub
 
     Private Sub Grid1_ColWidthChange(Sender As Object, e As FlexCell.Grid.ColWidthChangeEventArgs) Handles Grid1.ColWidthChange
-        Call CGirdInfo.SaveGirdInfo("物料库存查询", Grid1)
+        Call CGridInfo.SaveGridInfo("物料库存查询", Grid1)
     End Sub
 
     Private Sub Form_QueryStorage_Resize(sender As Object, e As EventArgs) Handles Me.Resize

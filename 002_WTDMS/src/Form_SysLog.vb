@@ -57,7 +57,7 @@ Public Class Form_SysLog
         RefreshList()
 
         ' Widths are restored only after RefreshList has set the column count.
-        CGirdInfo.LoadGridInfo("系统记录", Grid1)
+        CGridInfo.LoadGridInfo("系统记录", Grid1)
 
 
         Me.Left = My.Settings.FORM_SYSLOG_X
@@ -92,7 +92,7 @@ Public Class Form_SysLog
 
     Private Sub Grid1_ColWidthChange(ByVal Sender As Object, ByVal e As FlexCell.Grid.ColWidthChangeEventArgs) Handles Grid1.ColWidthChange
         ' Every width change is saved at once, under the same key that Load reads.
-        CGirdInfo.SaveGirdInfo("系统记录", Grid1)
+        CGridInfo.SaveGridInfo("系统记录", Grid1)
 
     End Sub
 End Class

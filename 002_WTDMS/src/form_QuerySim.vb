@@ -89,7 +89,7 @@ Public Class form_QuerySim
             Grid1.Cell(iloop, 0).Text = iloop
         Next
 
-        CGirdInfo.LoadGridInfo("料号查询", Grid1)
+        CGridInfo.LoadGridInfo("料号查询", Grid1)
         Grid1.Locked = True
     End Sub
 
@@ -253,7 +253,7 @@ Public Class form_QuerySim
     End Sub
 
     Private Sub Grid1_ColWidthChange(ByVal Sender As Object, ByVal e As FlexCell.Grid.ColWidthChangeEventArgs) Handles Grid1.ColWidthChange
-        CGirdInfo.SaveGirdInfo("料号查询", Grid1)
+        CGridInfo.SaveGridInfo("料号查询", Grid1)
     End Sub
 
     Private Sub form_QuerySim_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize

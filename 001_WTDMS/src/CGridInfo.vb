@@ -2,7 +2,7 @@
 ''' Keeps grid column widths and recent-entry lists across runs, under a key each, in the user
 ''' settings: one line per key, "key=value,value,...", each value escaped as a URI part.
 ''' </summary>
-Public Class CGirdInfo
+Public Class CGridInfo
 
     Private Shared Function Load(store As String, key As String) As String()
         For Each line As String In store.Split(CChar(vbLf))
@@ -22,7 +22,7 @@ Public Class CGirdInfo
         Return String.Join(vbLf, lines)
     End Function
 
-    Public Shared Sub SaveGirdInfo(key As String, grid As FlexCell.Grid)
+    Public Shared Sub SaveGridInfo(key As String, grid As FlexCell.Grid)
         Dim widths = Enumerable.Range(0, grid.Cols).Select(Function(c) grid.Column(c).Width.ToString())
         My.Settings.GRID_INFO = Save(My.Settings.GRID_INFO, key, widths.ToList())
         My.Settings.Save()
