@@ -177,7 +177,7 @@ Public Class PartNumberTests
         Dim g As FlexCell.Grid = Grid()
         Paste(g, 1, 1, Rows("C-", 60))
         g.Cell(60, 5).Text = ""
-        Assert.Equal("导入成功", Assert.Single(Messages(Sub() Click(m_Form, "Button2"))))
+        Assert.Equal("导入成功", Assert.Single(Messages(Sub() Click(m_Form, "btn_BatchImport"))))
         Assert.Equal(0.0, Value("SELECT `单重` FROM `料号表` WHERE `料号PN` = 'C-60'"))
         Assert.Equal(60L, Value("SELECT COUNT(*) FROM `料号表`"))
         Assert.Equal("O'Neil\60", Value("SELECT `物料名称` FROM `料号表` WHERE `料号PN` = 'C-60'"))
@@ -190,7 +190,7 @@ Public Class PartNumberTests
         AddPart("D-55", "旧", "旧")
         Dim g As FlexCell.Grid = Grid()
         Paste(g, 1, 1, Rows("D-", 60))
-        Dim text As String = Assert.Single(Messages(Sub() Click(m_Form, "Button2")))
+        Dim text As String = Assert.Single(Messages(Sub() Click(m_Form, "btn_BatchImport")))
         Assert.Contains("导入失败", text)
         Assert.Contains("Duplicate", text)
         Assert.Equal(51L, Value("SELECT COUNT(*) FROM `料号表`"))
@@ -203,7 +203,7 @@ Public Class PartNumberTests
         IO.Directory.CreateDirectory(dir)
         Environment.CurrentDirectory = dir
         Paste(Grid(), 1, 1, "E-1" & vbTab & "名")
-        Click(m_Form, "Button1")
+        Click(m_Form, "btn_SaveFile")
         Dim file As String = Assert.Single(IO.Directory.GetFiles(dir))
         Assert.Contains("E-1" & vbTab & "名", IO.File.ReadAllText(file))
     End Sub

@@ -52,13 +52,13 @@ Partial Class form_PartNumber
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.TabPage2 = New System.Windows.Forms.TabPage()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.btn_BatchImport = New System.Windows.Forms.Button()
         Me.btnTips = New System.Windows.Forms.Button()
         Me.cb_AutoOverWrite = New System.Windows.Forms.CheckBox()
         Me.btn_ImportAll = New System.Windows.Forms.Button()
         Me.tb_CurrentLocation = New System.Windows.Forms.TextBox()
         Me.tb_SelectedRow = New System.Windows.Forms.TextBox()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btn_SaveFile = New System.Windows.Forms.Button()
         Me.grid_ImportPartNoList = New FlexCell.Grid()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
@@ -376,13 +376,13 @@ Partial Class form_PartNumber
         '
         'TabPage2
         '
-        Me.TabPage2.Controls.Add(Me.Button2)
+        Me.TabPage2.Controls.Add(Me.btn_BatchImport)
         Me.TabPage2.Controls.Add(Me.btnTips)
         Me.TabPage2.Controls.Add(Me.cb_AutoOverWrite)
         Me.TabPage2.Controls.Add(Me.btn_ImportAll)
         Me.TabPage2.Controls.Add(Me.tb_CurrentLocation)
         Me.TabPage2.Controls.Add(Me.tb_SelectedRow)
-        Me.TabPage2.Controls.Add(Me.Button1)
+        Me.TabPage2.Controls.Add(Me.btn_SaveFile)
         Me.TabPage2.Controls.Add(Me.grid_ImportPartNoList)
         Me.TabPage2.Location = New System.Drawing.Point(4, 22)
         Me.TabPage2.Name = "TabPage2"
@@ -392,15 +392,15 @@ Partial Class form_PartNumber
         Me.TabPage2.Text = "批量导入"
         Me.TabPage2.UseVisualStyleBackColor = True
         '
-        'Button2
+        'btn_BatchImport
         '
-        Me.Button2.Font = New System.Drawing.Font("宋体", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.Button2.Location = New System.Drawing.Point(591, 4)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(98, 41)
-        Me.Button2.TabIndex = 10
-        Me.Button2.Text = "批量导入"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.btn_BatchImport.Font = New System.Drawing.Font("宋体", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.btn_BatchImport.Location = New System.Drawing.Point(591, 4)
+        Me.btn_BatchImport.Name = "btn_BatchImport"
+        Me.btn_BatchImport.Size = New System.Drawing.Size(98, 41)
+        Me.btn_BatchImport.TabIndex = 10
+        Me.btn_BatchImport.Text = "批量导入"
+        Me.btn_BatchImport.UseVisualStyleBackColor = True
         '
         'btnTips
         '
@@ -448,14 +448,14 @@ Partial Class form_PartNumber
         Me.tb_SelectedRow.TabIndex = 5
         Me.tb_SelectedRow.Text = "0"
         '
-        'Button1
+        'btn_SaveFile
         '
-        Me.Button1.Location = New System.Drawing.Point(49, 3)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(158, 43)
-        Me.Button1.TabIndex = 3
-        Me.Button1.Text = "保存文件（文件：c:\import.xls）"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btn_SaveFile.Location = New System.Drawing.Point(49, 3)
+        Me.btn_SaveFile.Name = "btn_SaveFile"
+        Me.btn_SaveFile.Size = New System.Drawing.Size(158, 43)
+        Me.btn_SaveFile.TabIndex = 3
+        Me.btn_SaveFile.Text = "保存文件（文件：c:\import.xls）"
+        Me.btn_SaveFile.UseVisualStyleBackColor = True
         '
         'grid_ImportPartNoList
         '
@@ -533,11 +533,11 @@ Partial Class form_PartNumber
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
     Friend WithEvents grid_ImportPartNoList As FlexCell.Grid
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btn_SaveFile As System.Windows.Forms.Button
     Friend WithEvents tb_CurrentLocation As System.Windows.Forms.TextBox
     Friend WithEvents tb_SelectedRow As System.Windows.Forms.TextBox
     Friend WithEvents cb_AutoOverWrite As System.Windows.Forms.CheckBox
     Friend WithEvents btnTips As Button
-    Friend WithEvents Button2 As Button
+    Friend WithEvents btn_BatchImport As Button
     Friend WithEvents btn_ImportAll As Button
 End Class

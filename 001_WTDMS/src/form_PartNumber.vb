@@ -325,7 +325,7 @@ Public Class form_PartNumber
     Private AutoImport_CurrentRow As Integer = 0
     Private AutoImport_AutoOverWrite As Boolean = False
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub btn_SaveFile_Click(sender As Object, e As EventArgs) Handles btn_SaveFile.Click
         grid_ImportPartNoList.ExportToExcel("d:\import.xls", False, False)
     End Sub
     '窗口左键单击
@@ -408,7 +408,7 @@ Public Class form_PartNumber
     End Sub
 
     Public AddDataToSqlDic As Dictionary(Of String, (String, Object()))
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub btn_BatchImport_Click(sender As Object, e As EventArgs) Handles btn_BatchImport.Click
         strSupplierID = "01"
         AddDataToSqlDic.Clear()
         Dim cmdContent As String = " START TRANSACTION;" & vbLf
