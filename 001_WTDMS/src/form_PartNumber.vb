@@ -84,11 +84,10 @@ Public Class form_PartNumber
         Dim i As Integer = 0
         combo_Supplier.Items.Clear()
 
-        Dim supp As New CSupplier
         Dim dtable As New DataTable
         Dim str As String = ""
 
-        If supp.QueryAll_IDAndName(dtable) = ERROR_CODE.SUCCESS Then
+        If m_Supplier.QueryAll_IDAndName(dtable) = ERROR_CODE.SUCCESS Then
             For i = 0 To dtable.Rows.Count - 1
                 str = dtable.Rows(i).Item(0) & ":" & dtable.Rows(i).Item(1)
                 combo_Supplier.Items.Add(str)
@@ -200,11 +199,7 @@ Public Class form_PartNumber
 
         Dim err As ERROR_CODE
         If PictureBox1.BackgroundImage IsNot Nothing Then
-            Dim BytesNeeded As Integer = CInt((PictureBox1.Width * _
-                                     PictureBox1.Height * _
-                                     Image.GetPixelFormatSize(Imaging.PixelFormat.Format24bppRgb)) / 8)
-            Dim bytes(BytesNeeded * 2) As Byte
-            Dim pos As Point = Me.PictureBox1.Location
+            Dim bytes() As Byte = Nothing
             Dim outimg As Image
             outimg = ZoomImage(PictureBox1.BackgroundImage, PictureBox1.Bounds)
             If GetBytesFromImage(outimg, bytes) = False Then
@@ -413,7 +408,6 @@ Public Class form_PartNumber
         AddDataToSqlDic.Clear()
         Dim cmdContent As String = " START TRANSACTION;" & vbLf
         Dim lstVal As New List(Of Integer)
-        Dim lastCount As Integer = grid_ImportPartNoList.Rows - 1
         For i As Integer = 1 To grid_ImportPartNoList.Rows - 1
             If String.IsNullOrEmpty(grid_ImportPartNoList.Cell(i, 0).Text) AndAlso String.IsNullOrEmpty(grid_ImportPartNoList.Cell(i, 1).Text) Then
                 Continue For
@@ -429,7 +423,7 @@ Public Class form_PartNumber
                             grid_ImportPartNoList.Cell(val, 8).Text = "OK"
                         Next
                     Else
-                        MsgBox(String.Format("导入失败:已导入({0}/{1}){2}{3}", (New Object() {i - 50, grid_ImportPartNoList.Rows - 1, vbLf, Transactionmsg})))
+                        MsgBox(String.Format("导入失败:已导入({0}/{1}){2}{3}", i - 50, grid_ImportPartNoList.Rows - 1, vbLf, Transactionmsg))
                         Exit Sub
                     End If
                     Console.WriteLine(cmdContent)
@@ -445,7 +439,7 @@ Public Class form_PartNumber
             Next
         Else
             Dim count = (grid_ImportPartNoList.Rows - 1) Mod 50
-            MsgBox(String.Format("导入失败:已导入({0}/{1}){2}{3}", New Object() {grid_ImportPartNoList.Rows - 1 - count, grid_ImportPartNoList.Rows - 1, vbLf, Transactionmsg}))
+            MsgBox(String.Format("导入失败:已导入({0}/{1}){2}{3}", grid_ImportPartNoList.Rows - 1 - count, grid_ImportPartNoList.Rows - 1, vbLf, Transactionmsg))
             Exit Sub
         End If
         MsgBox("导入成功")
