@@ -1,5 +1,3 @@
-Imports System.Drawing.Imaging
-
 ''' <summary>
 ''' 物料管理
 ''' </summary>
@@ -82,8 +80,6 @@ Public Class form_PartNumber
     Private Function GetSupplierList() As Boolean
         combo_Supplier.Items.Clear()
 
-        Dim m_Supplier As New CSupplier
-
         Dim dtData As New DataTable
         Dim strItem As String = ""
 
@@ -102,10 +98,10 @@ Public Class form_PartNumber
 
     Private Sub form_PartNumber_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Rights are bit flags; a zero result means the right is absent for this module.
-        If (Current_Rights(CHANGETYPE.MODULE_PARTNUMBER_MANAGE) And RIGHTS.READ) = 0 Then
+        If (Current_Rights(COL_RIGHTS.料号管理) And RIGHTS.READ) = 0 Then
             bt_Query.Enabled = False
         End If
-        If (Current_Rights(CHANGETYPE.MODULE_PARTNUMBER_MANAGE) And RIGHTS.WRITE) = 0 Then
+        If (Current_Rights(COL_RIGHTS.料号管理) And RIGHTS.WRITE) = 0 Then
             bt_Save.Enabled = False
         End If
 
@@ -177,14 +173,7 @@ Public Class form_PartNumber
 
         '新增或更新
         If IO.File.Exists(tb_PicPath.Text) Then
-            Dim length As Integer
             Dim curImage As Image
-            ' At the designed 200x200 size with 24 bits per pixel this is 200*200*24/8 = 120000
-            ' bytes. ReDim takes an upper bound, so the array holds length+1 elements.
-            length = PictureBox1.Width * PictureBox1.Height * Image.GetPixelFormatSize(PixelFormat.Format24bppRgb) / 8
-            ReDim buffer(length)
-
-            Dim oPoint As Point = PictureBox1.Location
             curImage = ZoomImage(PictureBox1.BackgroundImage, PictureBox1.Bounds)
 
             If Not GetBytesFromImage(curImage, buffer) Then
