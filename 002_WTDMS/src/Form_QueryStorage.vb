@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient.MySqlConnection
-Imports MySql.Data
 Imports MySql.Data.MySqlClient
 ''' <summary>
 ''' Stock lookup window. Each grid row is one part number; from column START onward there is one
@@ -70,7 +68,7 @@ Public Class Form_QueryStorage
         End If
 
         Grid1.Rows = 1
-        Grid1.Cols = 3
+        Grid1.Cols = COLS.START
         Grid1.Cell(0, COLS.序号).Text = "序号"
         Grid1.Cell(0, COLS.料号).Text = "料号"
         Grid1.Cell(0, COLS.总数量).Text = "总数量"

@@ -1,12 +1,11 @@
 Imports FlexCell
-Imports MySql.Data.MySqlClient
 Public Class form_UserManage
 
 
     Private m_Table As New System.Data.DataTable
     Private Sub form_UserManage_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        ' The Save button stays disabled unless the WRITE bit is set in Current_Rights(2).
-        If (Current_Rights(2) And RIGHTS.WRITE) = 0 Then
+        ' The Save button stays disabled unless the WRITE bit of 用户管理 is set.
+        If (Current_Rights(COL_RIGHTS.用户管理) And RIGHTS.WRITE) = 0 Then
             btSave.Enabled = False
         End If
 
@@ -15,7 +14,7 @@ Public Class form_UserManage
     End Sub
 
     Private Sub GetDataSet()
-        ' Loading the account table needs WRITE rights, not just READ.
+        ' RIGHTS.WRITE (2) is 用户管理's index: loading the account table needs its READ bit.
         SQL_Query(RIGHTS.WRITE, "SELECT * FROM `帐号表`", m_Table)
     End Sub
 
