@@ -37,16 +37,13 @@ Public Class Form_SysLog
             Grid1.Cell(0, i).Text = m_Table.Columns(i).ColumnName
         Next
 
-        Dim nRowIndex As Integer
         Dim nCount As Integer
         For nCount = 0 To m_Table.Rows.Count() - 1
 
             For i = 0 To m_Table.Columns.Count - 1
                 ' Data starts at grid row 1, below the header row. A null shows as empty text.
-                Grid1.Cell(nRowIndex + 1, i).Text = m_Table.Rows(nCount)(i) & ""
+                Grid1.Cell(nCount + 1, i).Text = m_Table.Rows(nCount)(i) & ""
             Next
-
-            nRowIndex = nRowIndex + 1
         Next
 
         Return True

@@ -165,7 +165,7 @@ Public Class form_Query
         End If
     End Function
 
-    Private Sub chklb_Table_SelectedIndexChanged(sender As Object, e As EventArgs) Handles clb_Table.SelectedIndexChanged
+    Private Sub clb_Table_SelectedIndexChanged(sender As Object, e As EventArgs) Handles clb_Table.SelectedIndexChanged
         If clb_Table.SelectedIndex >= 0 Then
             Fill_SectionList(clb_Table.SelectedIndex)
         End If
@@ -420,7 +420,6 @@ Public Class form_Query
     End Function
 
     Private Sub SQLGenerateFromCondition()
-        Dim Result As Boolean
         Dim strText As String
 
         Dim strSQL As String = ""
@@ -429,7 +428,6 @@ Public Class form_Query
         Dim strCOND As String = ""
         Dim strTABLE As String = ""
 
-        Dim AllConditionSet As Boolean
         For x = 0 To TableNameList.Count - 1
             Dim TblNode As SECTION_UNIT = TableNameList(x)
             If TblNode.check Then
@@ -452,15 +450,11 @@ Public Class form_Query
             End If
         Next
 
-        Dim colCount As Integer = Grid_Conditions.Cols
         Dim rowCount As Integer = Grid_Conditions.Rows
         Dim strOpName As String
 
-        AllConditionSet = True
         For i = 1 To rowCount - 1
-            Dim bSet As Boolean = True
-            Result = CheckConditionTableLineEmpty(i)
-            If Result Then
+            If CheckConditionTableLineEmpty(i) Then
                 If strCOND.Length > 0 Then
                     strCOND += " "
                 End If

@@ -37,7 +37,7 @@ Public Class form_QuerySim
         Dim query_sql As String
         Dim operator_index As Int32
         Dim likestr As Boolean
-        Dim operatorstr, Value_Str As String
+        Dim Value_Str As String
 
         query_sql = "SELECT `" & CPartNumber.m_COLS_NAME(1) & "`," & _
                               "`" & CPartNumber.m_COLS_NAME(2) & "`," & _
@@ -49,7 +49,6 @@ Public Class form_QuerySim
         operator_index = combo_Operate.SelectedIndex
         If (combo_Operate.Text.Length > 0) And (combo_Section.Text.Length > 0) And (tb_Value.Text.Length > 0) Then
 
-            operatorstr = rel_Operator(operator_index, 1)
             likestr = CBool(rel_Operator(operator_index, 3))
             Value_Str = GetValueString(tb_Value.Text)
             If likestr Then
