@@ -122,7 +122,6 @@ Public Class form_QuerySim
 
     Private Sub QueryData_Quick()
         Dim str As String
-        Dim likestr As Boolean
         Dim value_arr As String()
 
         str = "SELECT `" & CPartNumber.m_COLS_NAME(1) & "`," & _
