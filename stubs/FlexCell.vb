@@ -122,7 +122,7 @@ Namespace FlexCell
                 Return m_Grid.View.Columns(m_Col).Width
             End Get
             Set(value As Integer)
-                m_Grid.Layout(Sub() m_Grid.View.Columns(m_Col).Width = Math.Max(value, m_Grid.View.Columns(m_Col).MinimumWidth))
+                m_Grid.ChangeLayout(Sub() m_Grid.View.Columns(m_Col).Width = Math.Max(value, m_Grid.View.Columns(m_Col).MinimumWidth))
             End Set
         End Property
     End Class
@@ -307,11 +307,11 @@ Namespace FlexCell
                 Return m_Columns.Count
             End Get
             Set(value As Integer)
-                Layout(Sub() SetCols(Math.Max(value, 1)))
+                ChangeLayout(Sub() SetCols(Math.Max(value, 1)))
             End Set
         End Property
 
-        Friend Sub Layout(action As Action)
+        Friend Sub ChangeLayout(action As Action)
             m_Layout += 1
             Try
                 action()
@@ -596,7 +596,7 @@ Namespace FlexCell
 
 #Region "Data binding"
         Public Sub SetDataBinding(table As DataTable, Optional dataMember As String = "", Optional showHeader As Boolean = True, Optional headerRows As Integer = 1)
-            Layout(Sub() Bind(table, showHeader, headerRows))
+            ChangeLayout(Sub() Bind(table, showHeader, headerRows))
         End Sub
 
         Private Sub Bind(table As DataTable, showHeader As Boolean, headerRows As Integer)
